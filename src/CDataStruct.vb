@@ -138,3 +138,67 @@ Public Enum CESButtonStyle
     CESButtonWrapCaption = 14
     CESButtonIconAndWrapCaptionBelow = 15
 End Enum
+
+''' <summary>
+''' The ribbon's dynamic menus; each value makes the id TopMenu_&lt;value&gt;.
+''' </summary>
+Public Enum CESEnum_TopMenu
+    Design = 2
+    Reports = 3
+End Enum
+
+''' <summary>
+''' The add-in's menu entries; each value makes the id Menu_&lt;value&gt;.
+''' </summary>
+Public Enum CESEnum_MenuPara
+    Help = 1
+    TmpNew = 2
+    TmpOpen = 3
+    FillSelect = 4
+    MyWork = 5
+    TmpProp = 6
+    TmpAuth = 7
+    FldSingle = 8
+    FldMulti = 9
+    Table = 10
+    Rule = 11
+    OperationGroup = 12
+    Workflow = 13
+    PrtProp = 14
+    CaseSave = 15
+    ApplyRule = 16
+    FillInsRow = 17
+    FillDelRow = 18
+    FillInsColumn = 19
+    FillDelColumn = 20
+    FillLink = 21
+    FillPicture = 22
+    FillDate = 23
+    FillPopup = 24
+    FillPrevPage = 25
+    FillNextPage = 26
+    FillTempSave = 27
+    FillUntreadWI = 28
+    FillPrint = 29
+    FillMerge = 30
+    FillUnMerge = 31
+    FillRelatedDocs = 32
+    GatherFingerprint = 33
+End Enum
+
+''' <summary>
+''' 表格样式
+''' </summary>
+Public Enum CESEnum_TabStyle
+    TabNone = 0
+End Enum
+
+''' <summary>
+''' CAD文档类型
+''' </summary>
+Public Enum EsDocType
+    Pro
+    Auto
+    VeryGoodEda
+    Solidworks
+End Enum

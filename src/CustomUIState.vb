@@ -47,8 +47,8 @@ Friend Class CustomUIState
         Return MenuXml
     End Function
 
-    Private Shared m_hMenu As Dictionary(Of String, XmlElement)
-    Private Shared m_oXml As XmlDocument
+    Private Shared m_hMenu As New Dictionary(Of String, XmlElement)
+    Private Shared m_oXml As New XmlDocument
     Private Shared m_oRoot As XmlElement
     ''' <summary>
     ''' This reloads the bundled layout and rebuilds the id cache. That discards custom labels,
