@@ -65,7 +65,7 @@ Friend Class RibbonXmlBuilder
         If g_bApplyOldImage Then
             oNodes = oDoc.DocumentElement.SelectNodes(".//*[@imageMso!='']")
             For Each oNode As XmlElement In oNodes
-                oNode.SetAttribute("_imageMso", oNode.Attributes.Item("imageMso").Value)
+                oNode.SetAttribute("_imageMso", oNode.Attributes.ItemOf("imageMso").Value)
                 oNode.SetAttribute("getImage", "getImage")
                 oNode.RemoveAttribute("imageMso")
             Next
