@@ -33,9 +33,9 @@ Public Class PubFunc
 
         Dim fs As New FileStream(sourcePath, FileMode.Open, FileAccess.Read)
         Dim length As Long = fs.Length
-        ' A source already under the limit is left alone, and the method returns True without
+        ' A source at or under the limit is left alone, and the method returns True without
         ' writing a file.
-        If length < limitSize Then
+        If length <= limitSize Then
             fs.Dispose()
             targetPath = sourcePath
             Return True
@@ -216,7 +216,7 @@ Public Class PubFunc
         ' a listed name, such as "php5" or "jsx".
         If PubFunc.ItemExists(ext.ToLower(), "asp|aspx|ashx|asmx|cs|vb|vbs|js|jsp|php|htm|html|css|pl|py|shtml|sh|cgi", "|") = True Then Return True
         Dim pattern As String = "^(asp|aspx|ashx|asmx|cs|vb|vbs|js|jsp|php|htm|html|css|pl|py|shtml|sh|cgi)"
-        Dim m As Match = Regex.Match(ext, pattern)
+        Dim m As Match = Regex.Match(ext.ToLower(), pattern)
         If m.Success Then Return True
         Return False
     End Function
@@ -388,7 +388,7 @@ L0:
             If list = splitChar Then
                 itemList = ""
             Else
-                itemList = list.Substring(1, list.Length - 2)
+                itemList = list.Substring(splitChar.Length, list.Length - 2 * splitChar.Length)
             End If
             Return (itemList)
 
@@ -468,7 +468,7 @@ L0:
     Public Shared Function FileIsImage(ByVal fileName As String) As Boolean
         Dim nowFileExt As String = GetFileExtend(fileName)
         If nowFileExt = "" Then Return False
-        Return cstImageFileTypeExts.Contains(nowFileExt.ToLower())
+        Return PubFunc.ItemExists("." & nowFileExt, cstImageFileTypeExts, "|")
     End Function
 
     Public Shared Function GetFileName(filePath As String) As String
@@ -507,9 +507,7 @@ L0:
             setFileName = fileName.Substring(0, fileName.LastIndexOf("."))
 
         End If
-        ' The prefix test only works when path has no trailing backslash, because GetFiles joins
-        ' path and name with a single separator.
-        proFileName = path.ToLower & "\" & setFileName.ToLower
+        proFileName = System.IO.Path.Combine(path.ToLower, setFileName.ToLower)
 
         Try
             For Each dirFile In Directory.GetFiles(path)

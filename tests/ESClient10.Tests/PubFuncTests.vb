@@ -63,10 +63,11 @@ Public Class PubFuncTests
             Assert.Equal(0.75, small.Height / small.Width, 2)
         End Using
 
-        ' No limit, or a source already under it, writes nothing.
+        ' No limit, or a source under it or exactly at it, writes nothing.
         Dim untouched As String = Path.Combine(m_sDir, "none.jpg")
         Assert.True(PubFunc.CompressImage(photo, untouched, "0M"))
         Assert.True(PubFunc.CompressImage(target, untouched, "1M"))
+        Assert.True(PubFunc.CompressImage(target, untouched, New FileInfo(target).Length & "B"))
         Assert.False(File.Exists(untouched))
     End Sub
 
@@ -114,6 +115,9 @@ Public Class PubFuncTests
         Assert.True(PubFunc.CaxFileComp(EsDocType.Solidworks, "a.SLDPRT", "A.sldprt"))
         Assert.Equal("part.prt.3", PubFunc.RealFileName(EsDocType.Auto, m_sDir, "part.prt.3"))
         Assert.Equal("part.prt", PubFunc.RealFileName(EsDocType.Pro, m_sDir, "part.prt.3"))
+        File.WriteAllText(Path.Combine(m_sDir, "part.prt.1"), "")
+        File.WriteAllText(Path.Combine(m_sDir, "part.prt.3"), "")
+        Assert.Equal("part.prt.3", PubFunc.RealFileName(EsDocType.Pro, m_sDir, "part.prt"))
         Assert.Equal("part.prt.3", PubFunc.RealFileName(EsDocType.Pro, Path.Combine(m_sDir, "missing"), "part.prt.3"))
         Assert.Equal("part.prt", PubFunc.ProFileNameNoVer("part.prt.12"))
         Assert.Equal("part.prt", PubFunc.ProFileNameNoVer("part.prt"))
@@ -135,6 +139,8 @@ Public Class PubFuncTests
         Assert.Equal("a,c", PubFunc.RemoveItemFromList("b", list))
         list = "a"
         Assert.Equal("", PubFunc.RemoveItemFromList("a", list))
+        list = "A" & PubFunc.cstSplitChar & "B" & PubFunc.cstSplitChar & "C"
+        Assert.Equal("A" & PubFunc.cstSplitChar & "C", PubFunc.RemoveItemFromList("B", list, PubFunc.cstSplitChar))
         Assert.Equal("?,?,?", PubFunc.CharList("?", 3))
     End Sub
 
@@ -156,10 +162,11 @@ Public Class PubFuncTests
         Assert.Equal("", PubFunc.GetFileExtend(".cfg"))
         Assert.True(PubFunc.FileIsImage("x.PNG"))
         Assert.False(PubFunc.FileIsImage("x.doc"))
+        Assert.False(PubFunc.FileIsImage("main.c"))
         Assert.Equal("f.txt", PubFunc.GetFileName("c:\dir\f.txt"))
         Assert.Equal("", PubFunc.GetFileName("c:\dir\"))
         Assert.True(PubFunc.IsForbiddonUploadFile("a.PHP"))
-        Assert.True(PubFunc.IsForbiddonUploadFile("a.php5"))
+        Assert.True(PubFunc.IsForbiddonUploadFile("a.PHP5"))
         Assert.False(PubFunc.IsForbiddonUploadFile("a.pdf"))
         Assert.False(PubFunc.IsForbiddonUploadFile("noext"))
         Assert.Equal("3M 1KB", PubFunc.GetFileSizeSpec(0, 1, 2049))
