@@ -77,4 +77,14 @@ Namespace Excel
             Calls.Add("ActivateTab(" & ControlID & ")")
         End Sub
     End Class
+
+    ''' <summary>The control that Excel hands to the add-in's ribbon callbacks.</summary>
+    Public Class RibbonControl
+        Implements IRibbonControl
+        Public ReadOnly Property Id As String Implements IRibbonControl.Id
+
+        Public Sub New(ByVal controlId As String)
+            Id = controlId
+        End Sub
+    End Class
 End Namespace

@@ -4,15 +4,6 @@
 Imports Microsoft.Office.Core
 
 Module Program
-    Private Class RibbonControl
-        Implements IRibbonControl
-        Public ReadOnly Property Id As String Implements IRibbonControl.Id
-
-        Public Sub New(ByVal controlId As String)
-            Id = controlId
-        End Sub
-    End Class
-
     Sub Main(ByVal args As String())
         Dim xl As Object = CreateObject("Excel.Application")
         If args.Length > 0 Then xl.Version = args(0)
@@ -35,12 +26,12 @@ Module Program
 
         For Each menuId As String In {"TopMenu_2", "TopMenu_3"}
             Console.WriteLine("== getContent " & menuId)
-            Console.WriteLine(addIn.getContent(New RibbonControl(menuId)))
+            Console.WriteLine(addIn.getContent(New Excel.RibbonControl(menuId)))
         Next
 
         Console.WriteLine("== getLabel / getVisible")
         For Each controlId As String In {"Menu_1", "Menu_29", "Bar_2", "Sht_0"}
-            Dim control As New RibbonControl(controlId)
+            Dim control As New Excel.RibbonControl(controlId)
             Console.WriteLine(controlId & ": " & addIn.getLabel(control) & ", visible " & addIn.getVisible(control))
         Next
     End Sub

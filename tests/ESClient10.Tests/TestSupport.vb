@@ -6,15 +6,6 @@ Imports Microsoft.Office.Core
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Friend Module TestSupport
-    Friend Class RibbonControl
-        Implements IRibbonControl
-        Public ReadOnly Property Id As String Implements IRibbonControl.Id
-
-        Public Sub New(ByVal controlId As String)
-            Id = controlId
-        End Sub
-    End Class
-
     ''' <summary>Starts the add-in as Excel does, with the tests' App.config and server.xml.</summary>
     Friend Function StartAddIn(Optional ByVal version As String = "16.0") As (AddIn As Connect, Xl As Excel.Application)
         Dim xl As Excel.Application = CreateObject("Excel.Application")
