@@ -113,6 +113,7 @@ Friend Class RibbonXmlBuilder
                 Else
                     sLabel = .GetAttribute("Label")
                 End If
+                sLabel = System.Security.SecurityElement.Escape(sLabel)
 
                 onPre = .GetAttribute("onAction")
                 ' The tip value, not the id, selects the save-as and copy variants. Both variants

@@ -72,10 +72,10 @@ Public Class RibbonTests
         Assert.Single(menu.DocumentElement.SelectNodes("*[local-name()='menuSeparator']"))
 
         ' A second call replaces the recent entries instead of adding to them.
-        CustomUIState.createCaseRecent("13|Plan")
+        CustomUIState.createCaseRecent("13|Plan ""B"" <draft>")
         menu = Load(RibbonXmlBuilder.GetReportsMenuXml())
         Assert.Null(Node(menu, "Case_11"))
-        Assert.Equal("Plan", Node(menu, "Case_13").GetAttribute("label"))
+        Assert.Equal("Plan ""B"" <draft>", Node(menu, "Case_13").GetAttribute("label"))
     End Sub
 
     <Fact>
