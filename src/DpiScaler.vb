@@ -215,11 +215,12 @@ Friend Class DpiScaler
         If IsArray(sparams) Then
             lngIndexParams = UBound(sparams)
             For lngIndex = 0 To lngIndexParams
-                ' Each search restarts at position 1, so an "@" inside an inserted value is taken
-                ' as the next placeholder.
-                ipos = InStr(1, sValue, "@")
+                ' Each search starts after the last inserted value, so an "@" inside a value is
+                ' kept as it is.
+                ipos = InStr(ipos + 1, sValue, "@")
                 If ipos > 0 Then
                     sValue = Mid(sValue, 1, ipos - 1) & "[" & sparams(lngIndex) & "]" & Mid(sValue, ipos + 1)
+                    ipos += Len("[" & sparams(lngIndex) & "]") - 1
                 Else
                     Exit For
                 End If

@@ -63,7 +63,7 @@ Public Class DpiScalerTests
     Public Sub FormatPlaceholders_FillsEachAtInTurn()
         Assert.Equal("Row [3] of [10]", DpiScaler.FormatPlaceholders("Row @ of @", 3, 10))
         Assert.Equal("[1] @ @", DpiScaler.FormatPlaceholders("@ @ @", 1))
-        Assert.Equal("[a[c]b] and @", DpiScaler.FormatPlaceholders("@ and @", "a@b", "c"))
+        Assert.Equal("[a@b] and [c]", DpiScaler.FormatPlaceholders("@ and @", "a@b", "c"))
         Assert.Equal("no marks", DpiScaler.FormatPlaceholders("no marks", 1))
     End Sub
 End Class
