@@ -23,8 +23,9 @@ Public Class PubFunc
     ''' <param name="dftWidth">压缩目标宽度,默认1080</param> 
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function CompressImage(ByVal sourcePath As String, ByVal targetPath As String, ByVal fileSizeLimit As String, Optional ByVal dftWidth As Integer = 1080) As Boolean
-        ' A zero limit turns compression off. The method returns True and writes no file.
+    Public Shared Function CompressImage(ByVal sourcePath As String, ByRef targetPath As String, ByVal fileSizeLimit As String, Optional ByVal dftWidth As Integer = 1080) As Boolean
+        ' A zero limit turns compression off. The method returns True, writes no file and points
+        ' targetPath at sourcePath.
         Dim limitSize As Double = GetLimitFileSize(fileSizeLimit)
         If limitSize = 0 Then
             targetPath = sourcePath
@@ -34,7 +35,7 @@ Public Class PubFunc
         Dim fs As New FileStream(sourcePath, FileMode.Open, FileAccess.Read)
         Dim length As Long = fs.Length
         ' A source at or under the limit is left alone, and the method returns True without
-        ' writing a file.
+        ' writing a file, pointing targetPath at sourcePath.
         If length <= limitSize Then
             fs.Dispose()
             targetPath = sourcePath
@@ -95,6 +96,7 @@ Public Class PubFunc
             '重新加载更新过的Image
             msTemp = New MemoryStream()
             ms.WriteTo(msTemp)
+            msTemp.Position = 0
             bmp = Image.FromStream(msTemp)
         End If
 
@@ -251,10 +253,15 @@ Public Class PubFunc
         p.StartInfo.RedirectStandardError = True
         p.StartInfo.CreateNoWindow = True
         p.Start()
+        ' The output is read and dropped, so a full pipe cannot stall cmd.
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
         ' The command is fed to cmd's standard input and followed by "exit" so the shell ends. The
-        ' method returns without waiting for it.
+        ' method returns without waiting for it; the process is disposed when it exits.
         p.StandardInput.WriteLine(command)
         p.StandardInput.WriteLine("exit")
+        AddHandler p.Exited, Sub() p.Dispose()
+        p.EnableRaisingEvents = True
     End Sub
 
     ''' <summary>
@@ -271,7 +278,9 @@ Public Class PubFunc
         processInfo.Verb = "runas"
         processInfo.UseShellExecute = True
         processInfo.CreateNoWindow = True
-        Process.Start(processInfo).WaitForExit()
+        Using p As Process = Process.Start(processInfo)
+            p.WaitForExit()
+        End Using
     End Sub
 #End Region
 

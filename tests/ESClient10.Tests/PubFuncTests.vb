@@ -63,12 +63,17 @@ Public Class PubFuncTests
             Assert.Equal(0.75, small.Height / small.Width, 2)
         End Using
 
-        ' No limit, or a source under it or exactly at it, writes nothing.
-        Dim untouched As String = Path.Combine(m_sDir, "none.jpg")
-        Assert.True(PubFunc.CompressImage(photo, untouched, "0M"))
-        Assert.True(PubFunc.CompressImage(target, untouched, "1M"))
-        Assert.True(PubFunc.CompressImage(target, untouched, New FileInfo(target).Length & "B"))
-        Assert.False(File.Exists(untouched))
+        ' Still over the limit at the target width: the smaller image is saved at lower quality.
+        Assert.True(PubFunc.CompressImage(photo, target, "60K"))
+        Assert.InRange(New FileInfo(target).Length, 1, 60 * 1024)
+
+        ' No limit, or a source under it or exactly at it, writes nothing and points the target at the source.
+        For Each limit As String In {"0M", "1M", New FileInfo(target).Length & "B"}
+            Dim untouched As String = Path.Combine(m_sDir, "none.jpg")
+            Assert.True(PubFunc.CompressImage(target, untouched, limit))
+            Assert.Equal(target, untouched)
+        Next
+        Assert.False(File.Exists(Path.Combine(m_sDir, "none.jpg")))
     End Sub
 
     <Fact>
@@ -97,7 +102,8 @@ Public Class PubFuncTests
     <Fact>
     Public Sub RunCommand_RunsTheCommandThroughCmd()
         Dim outFile As String = Path.Combine(m_sDir, "out.txt")
-        PubFunc.RunCommand("echo hi > " & outFile)
+        ' Output that fills the pipe must not stall the command before it writes the file.
+        PubFunc.RunCommand("seq 1 100000; echo hi > " & outFile)
         For waited As Integer = 1 To 100
             If File.Exists(outFile) AndAlso File.ReadAllText(outFile) <> "" Then Exit For
             Threading.Thread.Sleep(100)
