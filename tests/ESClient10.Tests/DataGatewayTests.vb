@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Job 8: the server's data through DataGateway, signed in as Alice (7) on the tests' server.xml.</summary>
+''' <summary>The server's data through DataGateway, signed in as Alice (7) on the tests' server.xml.</summary>
 Public Class DataGatewayTests
     Public Sub New()
         StartAddIn()

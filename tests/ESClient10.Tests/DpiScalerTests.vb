@@ -2,7 +2,7 @@ Imports MetroFramework
 Imports MetroFramework.Controls
 Imports MetroFramework.Forms
 
-''' <summary>Jobs 5 and 6: localized text, and the scaling and captions of the add-in's forms.</summary>
+''' <summary>Localized text, and the scaling and captions of the add-in's forms.</summary>
 Public Class DpiScalerTests
     Private Class MyGrid
         Inherits DataGridView

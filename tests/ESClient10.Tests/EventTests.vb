@@ -1,6 +1,6 @@
 Imports EsXlUI
 
-''' <summary>Job 7: the UI library's events, answered through ESXlMain and xlOperator.</summary>
+''' <summary>The UI library's events, answered through ESXlMain and xlOperator.</summary>
 Public Class EventTests
     Private ReadOnly m_oXl As Excel.Application = StartAddIn().Xl
 

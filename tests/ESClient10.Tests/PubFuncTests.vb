@@ -2,7 +2,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Text
 
-''' <summary>Job 9: the file and list utilities in PubFunc.</summary>
+''' <summary>The file and list utilities in PubFunc.</summary>
 Public Class PubFuncTests
     Implements IDisposable
 

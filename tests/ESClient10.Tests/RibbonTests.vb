@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 to 4: the ribbon's definition, its dynamic menus, the menu state and its refresh.</summary>
+''' <summary>The ribbon's definition, its dynamic menus, the menu state and its refresh.</summary>
 Public Class RibbonTests
     Private Const Ns2006 As String = "http://schemas.microsoft.com/office/2006/01/customui"
     Private Const Ns2009 As String = "http://schemas.microsoft.com/office/2009/07/customui"

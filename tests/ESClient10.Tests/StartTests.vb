@@ -1,4 +1,4 @@
-''' <summary>Job 10: Excel loads the add-in, which sets itself going.</summary>
+''' <summary>Excel loads the add-in, which sets itself going.</summary>
 Public Class StartTests
     <Fact>
     Public Sub OnConnection_SetsTheAddInGoing()
