@@ -30,11 +30,11 @@ Friend Class MenuInvalidator
     End Sub
 
     Friend Shared Sub InvalidateTopMenu3()
-        RibbonInvalidator.InvalidateControl("TopMenu_" & CStr(3))
+        RibbonInvalidator.InvalidateControl("TopMenu_" & CESEnum_TopMenu.Reports)
     End Sub
 
     Friend Shared Sub InvalidateTopMenu2()
-        RibbonInvalidator.InvalidateControl("TopMenu_" & CStr(2))
+        RibbonInvalidator.InvalidateControl("TopMenu_" & CESEnum_TopMenu.Design)
     End Sub
 
     '刷新左上角图标及菜单
