@@ -3,8 +3,6 @@ Imports System.Xml
 Friend Class RibbonXmlBuilder
 
     Friend Shared Function GetCustomUiXml() As String
-        Dim sRet As String
-
         Dim sXml As String = CustomUIState.readFile("CustomUI")
 
         ' InvalidateEditMenu refreshes ReviewProtectWorkbookMenu in this format, so keep the two
@@ -70,21 +68,16 @@ Friend Class RibbonXmlBuilder
                 oNode.RemoveAttribute("imageMso")
             Next
         End If
-        sRet = oDoc.OuterXml
-        Return sRet
+        Return oDoc.OuterXml
     End Function
 
     '创建报表工具菜单
     Friend Shared Function GetReportsMenuXml() As String
-        Dim sRet As String
-        sRet = GetDynamicMXml(CESEnum_TopMenu.Reports)
-        Return sRet
+        Return GetDynamicMXml(CESEnum_TopMenu.Reports)
     End Function
     '创建设计菜单
     Friend Shared Function GetDesignMenuXml() As String
-        Dim sRet As String
-        sRet = GetDynamicMXml(CESEnum_TopMenu.Design)
-        Return sRet
+        Return GetDynamicMXml(CESEnum_TopMenu.Design)
     End Function
 
     '获取动态菜单字符串
@@ -119,10 +112,10 @@ Friend Class RibbonXmlBuilder
                 ' The tip value, not the id, selects the save-as and copy variants. Both variants
                 ' use getVisible for enabled and visible state.
                 If .GetAttribute("tip") = "caseSaveAs" Then
-                    sMxml &= "<button id=""" & .GetAttribute("id") & """ label=""" & sLabel & """ " & "" & " getEnabled=""getVisible"" getVisible=""getVisible"" tag=""caseSaveAs"" " & _
+                    sMxml &= "<button id=""" & .GetAttribute("id") & """ label=""" & sLabel & """  getEnabled=""getVisible"" getVisible=""getVisible"" tag=""caseSaveAs"" " & _
                         "imageMso=""FileSaveAs"" onAction=""" & onPre & """ />" & vbCrLf
                 ElseIf .GetAttribute("tip") = "caseCopyNew" Then
-                    sMxml &= "<button id=""" & .GetAttribute("id") & """ label=""" & sLabel & """ " & "" & " getEnabled=""getVisible"" getVisible=""getVisible"" tag=""caseCopyNew"" " & _
+                    sMxml &= "<button id=""" & .GetAttribute("id") & """ label=""" & sLabel & """  getEnabled=""getVisible"" getVisible=""getVisible"" tag=""caseCopyNew"" " & _
                         "imageMso=""Copy"" onAction=""" & onPre & """ />" & vbCrLf
                 Else
                     sMxml &= "<button id=""" & .GetAttribute("id") & """ label=""" & sLabel & """ " & _
