@@ -4,11 +4,11 @@
 ''' repository's ErrDescription, so callers need to catch it.
 ''' </summary>
 Friend Module DataGateway
-    Public Sub AppendUiLog(ByVal b As String)
+    Public Sub AppendUiLog(ByVal logLine As String)
         ' The log file sits in the application base directory and is created on first write. Each
         ' call appends one line ending in CRLF, and I/O errors go to the caller.
         Dim path As String = System.AppDomain.CurrentDomain.BaseDirectory + "uilog.txt"
-        System.IO.File.AppendAllText(path, b + ControlChars.CrLf)
+        System.IO.File.AppendAllText(path, logLine + ControlChars.CrLf)
     End Sub
 
     '获取部门id, 名称, 是否外部人员

@@ -782,14 +782,14 @@ L0:
                 mStack.Push(aChar)
             ElseIf ItemExists(aChar, rightBracketChars) Then
                 If mStack.Count = 0 Then Return False
-                If BracketMatchsAo(mStack.Pop().ToString(), aChar) = False Then Return False
+                If BracketsMatch(mStack.Pop().ToString(), aChar) = False Then Return False
             End If
         Next
         If mStack.Count = 0 Then Return True
         Return False
     End Function
 
-    Private Shared Function BracketMatchsAo(left As String, right As String) As Boolean
+    Private Shared Function BracketsMatch(left As String, right As String) As Boolean
         '检查两个符号是否对称
         If left = "(" AndAlso right = ")" Then Return True
         If left = "[" AndAlso right = "]" Then Return True
