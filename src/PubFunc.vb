@@ -581,8 +581,8 @@ L0:
         Dim ret As Boolean = False
         Try
             Dim fi As New System.IO.FileInfo(filePath)
-            sizeG = CType(fi.Length \ (1024 * 1024 * 1024), Long)
-            sizeM = CType(fi.Length \ (1024 * 1024) Mod 1024, Long)
+            sizeG = fi.Length \ (1024 * 1024 * 1024)
+            sizeM = fi.Length \ (1024 * 1024) Mod 1024
             ' These parts are not an exact split. KB rounds up, so 1 byte reports 1KB and 1536
             ' bytes report 2KB. On any error all three are zero and the method returns False.
             sizeKB = CType(Math.Ceiling(fi.Length / 1024) Mod 1024, Long)
